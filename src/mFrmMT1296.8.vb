@@ -2,7 +2,6 @@
 Option Strict Off
 Option Explicit On 
 Imports System
-Imports System.IO.File
 Imports System.Drawing
 
 Imports ORACLE = System.Data.OracleClient
