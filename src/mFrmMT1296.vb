@@ -368,6 +368,13 @@ Partial Public Class mFrmMT1296
     '表示処理
     '****************************************************************
     Private Sub FrmMT1296_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
+        ' The screen definition could not be read and subXml_画面定義_Read closed this form in Load,
+        ' a close that Mono ignores while the form is disabled; it is carried out here.
+        If mXml画面定義.Xmlタイトル Is Nothing Then
+            Me.Enabled = True
+            Me.Close()
+            Exit Sub
+        End If
 
         With gFrmプリント範囲
             ' Shown is raised once per form, so each handler is added only once.
@@ -516,6 +523,7 @@ Partial Public Class mFrmMT1296
             .mblnChk_Cancel = False
 
             'HPのセット
+            .glngIni担当者 = glngIni担当者 '画面の担当者（F1で戻される）
             .CntHP.mcntHP_NAME(8) = Format(glngIni担当者, "00000") 'HP担当
             ' Slot 8 was first written with "####0" and is rewritten here with "00000", so 42
             ' shows as "00042" instead of "42". The header is then drawn again.
@@ -552,7 +560,10 @@ Partial Public Class mFrmMT1296
             .ShowDialog()
             ' ShowDialog blocks until the print-range dialog is closed, so this hidden form closes
             ' right after it, and FormClosed then writes the settings and releases the shared
-            ' objects.
+            ' objects. Under Mono the Close on F1 is ignored while this form is disabled (a main form
+            ' closed inside the dialog's loop would leave its own loop running), so it is enabled
+            ' here for this Close.
+            Me.Enabled = True
             Me.Close()
 
         End With
