@@ -4,8 +4,10 @@ Imports MT12966
 
 ''' <summary>
 ''' Starts the program the way its Main does (Application.Run of the launcher form), on a thread
-''' of its own, and plays a script against it: each step waits until it can act, message boxes
-''' are read and answered, and the program's prompts are typed into.
+''' of its own, and plays a script against it: each step waits until it can act, then runs from
+''' the program's message loop; message boxes are read and answered, and the program's prompts
+''' are typed into. A step that fails ends the process with its error (runs are made in the
+''' harness process).
 ''' </summary>
 Public Class ProgramRun
     ''' <summary>The text of every message box shown, in order.</summary>
@@ -17,30 +19,21 @@ Public Class ProgramRun
     ''' <summary>Called with each message text as it appears.</summary>
     Public OnMessage As Action(Of String)
 
-    Private ReadOnly mSteps As New Queue(Of Func(Of Boolean))
+    Private ReadOnly mSteps As New Queue(Of KeyValuePair(Of Func(Of Boolean), Action))
     Private ReadOnly mAnswered As New HashSet(Of Form)
-    Private mInStep As Boolean
-    Private mError As Exception
+    Private mInvoker As Control
+    Private mStepRunning As Boolean
 
     ''' <summary>A step that runs once the input screen is up and no other dialog is open.</summary>
     Public Function OnScreen(ByVal action As Action(Of Frmプリント範囲.mFrmプリント範囲)) As ProgramRun
-        mSteps.Enqueue(Function()
-                           Dim frm = gFrmプリント範囲
-                           If frm Is Nothing OrElse Not frm.Visible Then Return False
-                           If Application.OpenForms.Cast(Of Form).Any(Function(f) f.Visible AndAlso f IsNot frm AndAlso TypeOf f IsNot mFrmMT1296) Then Return False
-                           action(frm)
-                           Return True
-                       End Function)
-        Return Me
+        Return WhenTrue(Function() gFrmプリント範囲 IsNot Nothing AndAlso gFrmプリント範囲.Visible AndAlso
+                            Not Application.OpenForms.Cast(Of Form).Any(Function(f) f.Visible AndAlso f IsNot gFrmプリント範囲 AndAlso TypeOf f IsNot mFrmMT1296),
+                        Sub() action(gFrmプリント範囲))
     End Function
 
     ''' <summary>A step that waits for condition, then runs action.</summary>
     Public Function WhenTrue(ByVal condition As Func(Of Boolean), ByVal action As Action) As ProgramRun
-        mSteps.Enqueue(Function()
-                           If Not condition() Then Return False
-                           action()
-                           Return True
-                       End Function)
+        mSteps.Enqueue(New KeyValuePair(Of Func(Of Boolean), Action)(condition, action))
         Return Me
     End Function
 
@@ -56,37 +49,42 @@ Public Class ProgramRun
         If Not thread.Join(seconds * 1000) Then
             Throw New TimeoutException("the program did not end; messages: " & String.Join(" | ", Messages))
         End If
-        If mError IsNot Nothing Then Throw New Exception("the program failed", mError)
     End Sub
 
     Private Sub RunLoop()
-        Try
-            Using timer As New Windows.Forms.Timer With {.Interval = 50}
-                AddHandler timer.Tick, AddressOf Tick
-                timer.Start()
-                Application.Run(New mFrmMT1296)
-            End Using
-        Catch ex As Exception
-            mError = ex
-        End Try
+        mInvoker = New Control
+        mInvoker.CreateControl()
+        Using timer As New Windows.Forms.Timer With {.Interval = 50}
+            AddHandler timer.Tick, AddressOf Tick
+            timer.Start()
+            Application.Run(New mFrmMT1296)
+        End Using
     End Sub
 
     Private Sub Tick(ByVal sender As Object, ByVal e As EventArgs)
+        Guarded(Sub()
+                    mAnswered.RemoveWhere(Function(f) Not f.Visible)
+                    For Each frm As Form In Application.OpenForms.Cast(Of Form).ToList()
+                        If frm.Visible AndAlso Not mAnswered.Contains(frm) AndAlso Answer(frm) Then mAnswered.Add(frm)
+                    Next
+                    If mStepRunning OrElse mSteps.Count = 0 OrElse Not mSteps.Peek().Key.Invoke() Then Exit Sub
+                    Dim action As Action = mSteps.Dequeue().Value
+                    mStepRunning = True
+                    ' Run from the message loop, not from this timer, which does not tick again
+                    ' until its handler returns: the dialogs a step opens are answered meanwhile.
+                    mInvoker.BeginInvoke(New Action(Sub() Guarded(Sub()
+                                                                      action()
+                                                                      mStepRunning = False
+                                                                  End Sub)))
+                End Sub)
+    End Sub
+
+    Private Shared Sub Guarded(ByVal action As Action)
         Try
-            mAnswered.RemoveWhere(Function(f) Not f.Visible)
-            For Each frm As Form In Application.OpenForms.Cast(Of Form).ToList()
-                If frm.Visible AndAlso Not mAnswered.Contains(frm) AndAlso Answer(frm) Then mAnswered.Add(frm)
-            Next
-            If mInStep OrElse mSteps.Count = 0 Then Exit Sub
-            mInStep = True
-            Try
-                If mSteps.Peek()() Then mSteps.Dequeue()
-            Finally
-                mInStep = False
-            End Try
+            action()
         Catch ex As Exception
-            mError = If(mError, ex)
-            Application.ExitThread()
+            Console.WriteLine(ex.ToString())
+            Environment.Exit(1)
         End Try
     End Sub
 
@@ -121,6 +119,11 @@ Public Class ProgramRun
     ''' <summary>A key as the user presses it on a form (F1-F12, with Keys.Shift for 13-24).</summary>
     Public Shared Sub PressKey(ByVal frm As Form, ByVal keyData As Keys)
         CallPrivate(frm, frm.GetType().Name & "_KeyDown", frm, New KeyEventArgs(keyData))
+    End Sub
+
+    ''' <summary>A key pressed after the step is over, so that later steps run in the dialog it opens.</summary>
+    Public Shared Sub PressKeyLater(ByVal frm As Form, ByVal keyData As Keys)
+        frm.BeginInvoke(New Action(Sub() PressKey(frm, keyData)))
     End Sub
 
     ''' <summary>Enter pressed in an input box of the input screen.</summary>
