@@ -526,7 +526,7 @@ Partial Public Class mFrmMT1296
         strSQL = strSQL & "   AND A.TENPO = B.TENPO " & vbCrLf
         strSQL = strSQL & "   AND A.JAN   = B.CD " & vbCrLf
         strSQL = strSQL & "   AND B.KAISYA = C.KAISYA(+) " & vbCrLf
-        strSQL = strSQL & "   AND B.SIIRE  = C.CD(+) " & vbCrLf
+        strSQL = strSQL & "   AND B.BUMON  = C.CD(+) " & vbCrLf
 
         ' The colour, size and season names come from SNAME rows with MAIN 8, 6 and 3
         ' respectively, matched on SUB.
