@@ -39,6 +39,7 @@ Namespace Global.Frmプリント範囲
 
         Public Sub New()
             InitializeComponent()
+            sub項目Event_Set()
         End Sub
 
         Public Sub subFkey_Function()
@@ -134,10 +135,7 @@ Namespace Global.Frmプリント範囲
         End Sub
 
         ''' <summary>Enter raises TxtIn; in the store From box it then starts the input, elsewhere focus moves on.</summary>
-        Private Sub txt_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles txt店舗From.KeyDown, txt店舗To.KeyDown, txt日付From.KeyDown, txt日付To.KeyDown,
-                txt部門From.KeyDown, txt部門To.KeyDown, txt仕入先From.KeyDown, txt仕入先To.KeyDown, txtメーカーFrom.KeyDown, txtメーカーTo.KeyDown,
-                txt商品From.KeyDown, txt商品To.KeyDown, txt品番From.KeyDown, txtカラーFrom.KeyDown, txtサイズFrom.KeyDown, txt季節From.KeyDown,
-                txtカラー名称From.KeyDown, txtサイズ名称From.KeyDown
+        Private Sub txt_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs)
             If e.KeyCode <> Keys.Enter Then Exit Sub
             e.SuppressKeyPress = True
             RaiseEvent Frmプリント範囲_TxtIn(CInt(CType(sender, Control).Tag))
@@ -148,35 +146,22 @@ Namespace Global.Frmプリント範囲
             End If
         End Sub
 
-        Private Sub txt_GotFocus(ByVal sender As Object, ByVal e As EventArgs) Handles txt店舗From.GotFocus, txt店舗To.GotFocus, txt日付From.GotFocus, txt日付To.GotFocus,
-                txt部門From.GotFocus, txt部門To.GotFocus, txt仕入先From.GotFocus, txt仕入先To.GotFocus, txtメーカーFrom.GotFocus, txtメーカーTo.GotFocus,
-                txt商品From.GotFocus, txt商品To.GotFocus, txt品番From.GotFocus, txtカラーFrom.GotFocus, txtサイズFrom.GotFocus, txt季節From.GotFocus,
-                txtカラー名称From.GotFocus, txtサイズ名称From.GotFocus
-            RaiseEvent Frmプリント範囲_Got(CInt(CType(sender, Control).Tag))
-        End Sub
-
-        Private Sub txt_LostFocus(ByVal sender As Object, ByVal e As EventArgs) Handles txt店舗From.LostFocus, txt店舗To.LostFocus, txt日付From.LostFocus, txt日付To.LostFocus,
-                txt部門From.LostFocus, txt部門To.LostFocus, txt仕入先From.LostFocus, txt仕入先To.LostFocus, txtメーカーFrom.LostFocus, txtメーカーTo.LostFocus,
-                txt商品From.LostFocus, txt商品To.LostFocus, txt品番From.LostFocus, txtカラーFrom.LostFocus, txtサイズFrom.LostFocus, txt季節From.LostFocus,
-                txtカラー名称From.LostFocus, txtサイズ名称From.LostFocus
-            RaiseEvent Frmプリント範囲_Lost(CInt(CType(sender, Control).Tag))
-        End Sub
-
-        Private Sub txt_TextChanged(ByVal sender As Object, ByVal e As EventArgs) Handles txt店舗From.TextChanged, txt店舗To.TextChanged, txt日付From.TextChanged, txt日付To.TextChanged,
-                txt部門From.TextChanged, txt部門To.TextChanged, txt仕入先From.TextChanged, txt仕入先To.TextChanged, txtメーカーFrom.TextChanged, txtメーカーTo.TextChanged,
-                txt商品From.TextChanged, txt商品To.TextChanged, txt品番From.TextChanged, txtカラーFrom.TextChanged, txtサイズFrom.TextChanged, txt季節From.TextChanged,
-                txtカラー名称From.TextChanged, txtサイズ名称From.TextChanged
-            RaiseEvent Frmプリント範囲_Txtchg(CInt(CType(sender, Control).Tag))
-        End Sub
-
-        Private Sub chk1_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles chk1_1.CheckedChanged, chk1_2.CheckedChanged, chk1_3.CheckedChanged,
-                chk1_4.CheckedChanged, chk1_5.CheckedChanged, chk1_6.CheckedChanged, chk1_7.CheckedChanged, chk1_8.CheckedChanged
-            RaiseEvent Frmプリント範囲_Chk1Chg(CInt(CType(sender, Control).Tag))
-        End Sub
-
-        Private Sub chk2_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles chk2_1.CheckedChanged, chk2_2.CheckedChanged, chk2_3.CheckedChanged,
-                chk2_4.CheckedChanged, chk2_5.CheckedChanged, chk2_6.CheckedChanged, chk2_7.CheckedChanged, chk2_8.CheckedChanged
-            RaiseEvent Frmプリント範囲_Chk2chg(CInt(CType(sender, Control).Tag))
+        ''' <summary>Each input box raises its events with its item index, which its Tag holds; each check box with its number.</summary>
+        Private Sub sub項目Event_Set()
+            For Each box As TextBox In New TextBox() {txt店舗From, txt店舗To, txt日付From, txt日付To, txt部門From, txt部門To, txt仕入先From, txt仕入先To,
+                                                     txtメーカーFrom, txtメーカーTo, txt商品From, txt商品To, txt品番From, txtカラーFrom, txtサイズFrom, txt季節From,
+                                                     txtカラー名称From, txtサイズ名称From}
+                AddHandler box.KeyDown, AddressOf txt_KeyDown
+                AddHandler box.GotFocus, Sub(sender, e) RaiseEvent Frmプリント範囲_Got(CInt(CType(sender, Control).Tag))
+                AddHandler box.LostFocus, Sub(sender, e) RaiseEvent Frmプリント範囲_Lost(CInt(CType(sender, Control).Tag))
+                AddHandler box.TextChanged, Sub(sender, e) RaiseEvent Frmプリント範囲_Txtchg(CInt(CType(sender, Control).Tag))
+            Next
+            For Each box As CheckBox In New CheckBox() {chk1_1, chk1_2, chk1_3, chk1_4, chk1_5, chk1_6, chk1_7, chk1_8}
+                AddHandler box.CheckedChanged, Sub(sender, e) RaiseEvent Frmプリント範囲_Chk1Chg(CInt(CType(sender, Control).Tag))
+            Next
+            For Each box As CheckBox In New CheckBox() {chk2_1, chk2_2, chk2_3, chk2_4, chk2_5, chk2_6, chk2_7, chk2_8}
+                AddHandler box.CheckedChanged, Sub(sender, e) RaiseEvent Frmプリント範囲_Chk2chg(CInt(CType(sender, Control).Tag))
+            Next
         End Sub
 
     End Class

@@ -16,15 +16,6 @@ Namespace System.Data.OracleClient
             mcnn = New NpgsqlConnection(connectionString)
         End Sub
 
-        Public Property ConnectionString As String
-            Get
-                Return mcnn.ConnectionString
-            End Get
-            Set(ByVal value As String)
-                mcnn.ConnectionString = value
-            End Set
-        End Property
-
         Public ReadOnly Property State As ConnectionState
             Get
                 Return mcnn.State
