@@ -390,6 +390,7 @@ Partial Public Class mFrmMT1296
         Else
             strSQL = strSQL & "    AND A.TENPO = " & gintIni処理店舗 & vbCrLf
         End If
+        strSQL = strSQL & "    AND A.DELDATE IN ( 0 , 99999999 ) " & vbCrLf
         strSQL = strSQL & " AND EXISTS ( SELECT 1 FROM SYOHN C " & vbCrLf
         strSQL = strSQL & "               WHERE C.KAISYA = " & gintIni会社 & vbCrLf
         strSQL = strSQL & "                 AND A.TENPO = C.TENPO " & vbCrLf

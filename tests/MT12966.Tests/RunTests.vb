@@ -199,9 +199,11 @@ Public Class RunTests
     Public Sub Stock_WithDepartment_IsReKeyedAndMerged()
         If RanInHarness() Then Return
         Exec("INSERT INTO ZAITZ (KAISYA, S_DATE, TENPO, BUMON, JAN, MKUBN, DELDATE, TAKOSU, TADKEI, HINBAN) VALUES " &
-             "(1, 20260601, 1, 10, 1001, 0, 0, 3, 300, 'H-OLD'), (1, 20260601, 1, 11, 1001, 0, 0, 5, 500, 'H-OLD'), (1, 20260601, 1, 10, 1001, 1, 0, 7, 700, 'H-OLD')")
+             "(1, 20260601, 1, 10, 1001, 0, 0, 3, 300, 'H-OLD'), (1, 20260601, 1, 11, 1001, 0, 0, 5, 500, 'H-OLD'), (1, 20260601, 1, 10, 1001, 1, 0, 7, 700, 'H-OLD'), " &
+             "(1, 20260601, 1, 12, 1001, 0, 20260101, 9, 900, 'H-OLD')")
         RunF12({1, 4}, {6})
-        Assert.Equal("20,0,8.00,800.00,H-NEW,0,MT1296|20,1,7.00,700.00,H-NEW,0,MT1296", Snapshot("ZAITZ", "BUMON, MKUBN, TAKOSU, TADKEI, HINBAN, DELDATE, PGMID", "MKUBN"))
+        Assert.Equal("12,0,9.00,900.00,H-OLD,20260101,|20,0,8.00,800.00,H-NEW,0,MT1296|20,1,7.00,700.00,H-NEW,0,MT1296",
+                     Snapshot("ZAITZ", "BUMON, MKUBN, TAKOSU, TADKEI, HINBAN, DELDATE, PGMID", "DELDATE DESC, MKUBN"))
         Dim log As String = File.ReadAllText(LogFile)
         Assert.Contains(",在庫部門  (ZAITZ)  : ,00000002 ,明細変更", log)
         Assert.Contains(",在庫他　  (ZAITZ)  : ,00000003 ,明細変更", log)
