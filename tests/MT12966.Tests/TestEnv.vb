@@ -59,8 +59,4 @@ Public Module TestEnv
             cnn.Close()
         End Try
     End Function
-
-    Public Function Value(ByVal sql As String) As Object
-        Return Rows(sql)(0)(0)
-    End Function
 End Module
