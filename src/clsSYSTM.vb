@@ -29,10 +29,10 @@ Namespace Global.clsSYSTM
             With dtb.Rows(0)
                 mudtSYSTM(0).mintHAJIME = CInt(.Item(0))
                 mudtSYSTM(0).mintSIME = CInt(.Item(1))
-                mudtSYSTM(0).mstrADDR1 = CStr(.Item(2))
-                mudtSYSTM(0).mstrADDR2 = CStr(.Item(3))
-                mudtSYSTM(0).mstrNM = CStr(.Item(4))
-                mudtSYSTM(0).mstrTEL = CStr(.Item(5))
+                mudtSYSTM(0).mstrADDR1 = .Item(2).ToString
+                mudtSYSTM(0).mstrADDR2 = .Item(3).ToString
+                mudtSYSTM(0).mstrNM = .Item(4).ToString
+                mudtSYSTM(0).mstrTEL = .Item(5).ToString
             End With
             Return True
         End Function

@@ -34,10 +34,12 @@ Public Class StartTests
     Public Sub Start_ReadsTheStoreLockAndTextColourAndSizeSwitches()
         If RanInHarness() Then Return
         Exec("INSERT INTO SNAME (KAISYA, MAIN, SUB, VALUE1) VALUES (1, 999, 40, 1), (1, 999, 49, 1), (1, 999, 50, 1), (2, 999, 40, 0)")
+        Exec("INSERT INTO SYSTM (KAISYA, HAJIME, SIME, ADDR1, NM) VALUES (1, 3, 20, '東京都', '本社')")
         Dim productLock As Integer = -1
         Dim run As New ProgramRun
         run.OnScreen(Sub(frm) productLock = gobjSyohn.mintSyohnTenpoLock).Quit().Run()
         Assert.Equal({1, 1, 1, 1}, {gintSyohnTenpoLock, gintCOLOR, gintSIZE, productLock})
+        Assert.Equal({"東京都", "本社", ""}, {gstrSysADDR, gstrSysNM, gstrSysTel})
 
         Exec("DELETE FROM SNAME")
         run = New ProgramRun
