@@ -382,6 +382,7 @@ Partial Public Class mFrmMT1296
             Case 17
                 frmMT1296_Seting = New FrmMT1296_設定
                 frmMT1296_Seting.ShowDialog()
+                frmMT1296_Seting.Dispose()
 
                 frmMT1296_Seting = Nothing
                 Call mFrm.CntFP.cntsubFP_Disp(1)
