@@ -1,6 +1,6 @@
 ''' <summary>
 ''' The screen definition records: each comma-separated definition in the XML file is parsed into
-''' one of these by mFrmMT1296.6, and the input screen lays itself out from them.
+''' one of these by subXml_to_項目Data, and the input screen lays itself out from them.
 ''' </summary>
 Namespace Global.cls共通処理
 
