@@ -92,8 +92,6 @@ Public Class FrmMT1296_設定
     '処理概要：パスワードを確認し、違う場合は画面を閉じる
     '*******************************************************************************
     Private Sub sub処理開始()
-        Dim strmsg As String
-        Dim intCo As Integer
 
         'パスワード入力画面表示
         gobjPassWord.ShowDialog()

@@ -443,11 +443,6 @@ Partial Public Class mFrmMT1296
 
         Dim mblnChk As Boolean = True
 
-        Dim mFrm As mFrmプリント範囲
-
-        mFrm = gFrmプリント範囲
-
-
         If FncSELECT_Check() = False Then
             MsgBox("対象項目が選択されていません。  実行を中止します。")
             mblnChk = False
@@ -461,7 +456,6 @@ Partial Public Class mFrmMT1296
         End If
 
 fnc実行条件チェック_Exit:
-        mFrm = Nothing
         fnc実行条件チェック = mblnChk
 
     End Function

@@ -25,11 +25,8 @@ Partial Public Class mFrmMT1296
         Fncデータ設定実行 = True
         Dim Ret As System.Windows.Forms.DialogResult
         Dim i As Integer
-        Dim j As Integer = 0
         Dim strmsg As String
         Dim strmsg_c As String = ""
-        Dim lngret As Long
-        Dim strSubTitle As String
 
         strmsg = "明細再設定処理を確定してもよいですか。？？"
 
