@@ -148,16 +148,16 @@ Partial Public Class mFrmMT1296
     ''' </summary>
     Sub gFrmプリント範囲_Chk1Chg(ByVal e As Integer)
 
-        Dim ManClor As Color
+        Dim colチェック As Color
 
-        ManClor = Color.Blue
+        colチェック = Color.Blue
 
         With gFrmプリント範囲
             Select Case (e)
 
                 Case 1
                     If .chk1_1.Checked = True Then
-                        .chk1_1.ForeColor = ManClor
+                        .chk1_1.ForeColor = colチェック
                     Else
                         .chk1_1.ForeColor = Color.Silver
                     End If
@@ -166,7 +166,7 @@ Partial Public Class mFrmMT1296
                 ' only if row 2 flag 2 is set.
                 Case 2
                     If .chk1_2.Checked = True Then
-                        .chk1_2.ForeColor = ManClor
+                        .chk1_2.ForeColor = colチェック
                         .chk2_2.Checked = False
                         .chk2_2.Visible = False
                     Else
@@ -179,35 +179,35 @@ Partial Public Class mFrmMT1296
 
                 Case 3
                     If .chk1_3.Checked = True Then
-                        .chk1_3.ForeColor = ManClor
+                        .chk1_3.ForeColor = colチェック
                     Else
                         .chk1_3.ForeColor = Color.Silver
                     End If
 
                 Case 4
                     If .chk1_4.Checked = True Then
-                        .chk1_4.ForeColor = ManClor
+                        .chk1_4.ForeColor = colチェック
                     Else
                         .chk1_4.ForeColor = Color.Silver
                     End If
 
                 Case 5
                     If .chk1_5.Checked = True Then
-                        .chk1_5.ForeColor = ManClor
+                        .chk1_5.ForeColor = colチェック
                     Else
                         .chk1_5.ForeColor = Color.Silver
                     End If
 
                 Case 6
                     If .chk1_6.Checked = True Then
-                        .chk1_6.ForeColor = ManClor
+                        .chk1_6.ForeColor = colチェック
                     Else
                         .chk1_6.ForeColor = Color.Silver
                     End If
 
                 Case 7
                     If .chk1_7.Checked = True Then
-                        .chk1_7.ForeColor = ManClor
+                        .chk1_7.ForeColor = colチェック
                     Else
                         .chk1_7.ForeColor = Color.Silver
                     End If
@@ -230,7 +230,7 @@ Partial Public Class mFrmMT1296
                         .chk2_4.Visible = False
                         .chk2_7.Visible = False
                         .chk2_8.Visible = False
-                        .chk1_8.ForeColor = ManClor
+                        .chk1_8.ForeColor = colチェック
 
                     Else
                         If gudtチェックボックス項目Data(2).mblnchkNm1Flag = True Then
